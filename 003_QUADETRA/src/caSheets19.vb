@@ -1,0 +1,172 @@
+Option Compare Text
+
+Imports System.Windows.Forms
+Imports System.Reflection
+
+Imports ACSMCOMPONENTS19Lib
+Imports AcSmDatabase = ACSMCOMPONENTS19Lib.AcSmDatabase
+Imports AcSmFileReference = ACSMCOMPONENTS19Lib.AcSmFileReference
+Imports AcSmSheetSetMgr = ACSMCOMPONENTS19Lib.AcSmSheetSetMgr
+Imports AcSmComponent = ACSMCOMPONENTS19Lib.AcSmComponent
+Imports AcSmDatabaseLocker = ACSMCOMPONENTS19Lib.AcSmDatabaseLocker
+Imports AcSmSheet = ACSMCOMPONENTS19Lib.AcSmSheet
+Imports AcSmSheetView = ACSMCOMPONENTS19Lib.AcSmSheetView
+Imports AcSmSheetSet = ACSMCOMPONENTS19Lib.AcSmSheetSet
+Imports AcSmSubset = ACSMCOMPONENTS19Lib.AcSmSubset
+Imports AcSmProject = ACSMCOMPONENTS19Lib.AcSmProject
+Imports AcSmCustomPropertyValue = ACSMCOMPONENTS19Lib.AcSmCustomPropertyValue
+Imports IAcSmResources = ACSMCOMPONENTS19Lib.IAcSmResources
+Imports AcSmLockStatus = ACSMCOMPONENTS19Lib.AcSmLockStatus
+Imports System.Runtime.InteropServices
+Imports System.IO
+
+Module caSheets19
+    ' Locks the database for editing
+    Public Function LockDatabase(oSheetDb As AcSmDatabase) As Boolean
+        ' Only an unlocked database is locked. Any other lock status returns False and leaves the
+        ' database as it is.
+        If oSheetDb.GetLockStatus() = AcSmLockStatus.AcSmLockStatus_UnLocked Then
+            oSheetDb.LockDb(oSheetDb)
+            Return True
+        End If
+        Return False
+    End Function
+    ' Unlocks the database after editing
+    Public Function UnlockDatabase(oSheetDb As AcSmDatabase) As Boolean
+        ' Only a lock held locally is released, and True commits the changes made while it was
+        ' locked. Any other status returns False without change.
+        If oSheetDb.GetLockStatus() = AcSmLockStatus.AcSmLockStatus_Locked_Local Then
+            oSheetDb.UnlockDb(oSheetDb, True)
+            Return True
+        End If
+        Return False
+    End Function
+
+    ' Create a Subset in controlled database
+    Public Function CreateSubset(oSheetDb As AcSmDatabase, strName As [String], strDesc As [String], _
+                                  Optional strNewSheetLocation As [String] = "", Optional strNewSheetDWTLocation As [String] = "", Optional strNewSheetDWTLayout As [String] = "", Optional bPromptForDWT As Boolean = False) As AcSmSubset
+        ' Create the subset
+        Dim oSubSet As AcSmSubset = DirectCast(oSheetDb.GetSheetSet().CreateSubset(strName, strDesc), AcSmSubset)
+
+        ' If there is a drawing file associated with the database then set the location new sheets to be the same location
+        Dim sDrawDir As [String] = Mid(oSheetDb.GetFileName(), 1, InStrRev(oSheetDb.GetFileName(), IO.Path.DirectorySeparatorChar))
+
+        ' Set the New Sheet Location
+        Dim oNewSheetLocation As IAcSmFileReference = oSubSet.GetNewSheetLocation()
+        ' sDrawDir is the folder of the database file, keeping the final separator. For example,
+        ' "C:\Sets\Plan.dst" gives "C:\Sets\". A file name without a separator gives an empty
+        ' string.
+        If strNewSheetLocation <> "" Then
+            ' A new sheet location has been specified so use that path
+            oNewSheetLocation.SetFileName(strNewSheetLocation)
+        Else
+            ' Use the path of the controlling database as the default
+            oNewSheetLocation.SetFileName(sDrawDir)
+        End If
+        ' The edited reference is stored back on the subset.
+        oSubSet.SetNewSheetLocation(oNewSheetLocation)
+
+        Dim oDwtLayoutRef As AcSmAcDbLayoutReference = oSubSet.GetDefDwtLayout()
+
+        ' Template settings are written only when a template path is given. Otherwise the layout
+        ' name argument is not used.
+        If strNewSheetDWTLocation <> "" Then
+            'A drawing template path and layout has been specified so set the properties on the subset
+            oDwtLayoutRef.SetFileName(strNewSheetDWTLocation)
+            oDwtLayoutRef.SetName(strNewSheetDWTLayout)
+            oSubSet.SetDefDwtLayout(oDwtLayoutRef)
+        End If
+
+        '' Set whether to prompt for a DWT
+        oSubSet.SetPromptForDwt(bPromptForDWT)
+
+        ' Return the subset
+        Return oSubSet
+
+    End Function
+
+
+    '' Import a new Sheet - Function
+    ' The component could be a subset or  the database
+    Public Function [ImportASheet](oComp As IAcSmComponent, strTitle As [String],
+                                    strDesc As [String], strNumber As [String],
+                                    strFileName As [String], strLayout As [String]) As AcSmSheet
+        ' The three objects are created from their class IDs at run time.
+        Const progID1 As String = "67216A8C-511A-42F1-8129-A4831F29CAF3" ' subset
+        Const progID2 As String = "E519390B-4446-42A2-8DC6-831C23A7B39B" ' database
+        Const progID3 As String = "76C3138F-E2FC-4905-977E-4032E827EF64" ' layout reference
+        Dim oNewSheet As AcSmSheet
+        Dim ts1 As Type = Type.GetTypeFromCLSID(New System.Guid(progID1))
+        Dim oSubset As AcSmSubset
+        oSubset = Activator.CreateInstance(ts1)
+        Dim ts2 As Type = Type.GetTypeFromCLSID(New System.Guid(progID2))
+        Dim db As AcSmDatabase
+        db = Activator.CreateInstance(ts2)
+        Dim ts3 As Type = Type.GetTypeFromCLSID(New System.Guid(progID3))
+        Dim oLayout As AcSmAcDbLayoutReference
+        oLayout = Activator.CreateInstance(ts3)
+
+        '' Find the drawing and the layout within a drawing
+        ' Create a layout reference object
+        oLayout.InitNew(oComp)
+        ' Because of Option Compare Text, this type name test ignores case. Any component that is
+        ' not a subset is handled as the database.
+        If oComp.GetTypeName() = "AcSmSubset" Then
+
+            oSubset = DirectCast(oComp, AcSmSubset)
+            ' The layout reference was initialized with the component as its owner before the
+            ' drawing file and layout name are set.
+            oLayout.SetFileName(strFileName)  ' this is the drawing file
+            oLayout.SetName(strLayout)  ' this is the name of the layout to be imported
+
+            '' Import the new sheet
+            oNewSheet = oSubset.ImportSheet(oLayout)
+        Else
+            ' oComp must be a database here, since every non-subset component ends up in this
+            ' branch.
+            db = oComp
+            oLayout.SetFileName(strFileName)
+            oLayout.SetName(strLayout)
+
+            oNewSheet = db.GetSheetSet().ImportSheet(oLayout)
+        End If
+
+        '' Assign the Title, Number and Description to the Sheet properties
+        oNewSheet.SetName(strTitle)
+        oNewSheet.SetDesc(strDesc)
+        ' The title is also used as the sheet's name.
+        oNewSheet.SetTitle(strTitle)
+        oNewSheet.SetNumber(strNumber)
+
+
+        '' Place the Sheet within the Sheet Set
+        ' Pass in nulls to indicate I want to add to end of list of subcomponents
+        ' This code places the new Sheet At The End Of A Subset If The Component is a Subset, Otherwise it adds to the end of the database
+        If oComp.GetTypeName() = "AcSmSubset" Then
+            oSubset.InsertComponentAfter(oNewSheet, Nothing)
+        Else
+            db.GetSheetSet().InsertComponentAfter(oNewSheet, Nothing)
+        End If
+
+        Return oNewSheet
+    End Function
+
+    ' Add a Resource File Location to the Sheet Set
+    Public Sub AddResourceFileLocation(sheetSetDatabase As AcSmDatabase, resourceLoc As String)
+        ' Add resource info to Sheet Set
+        Const progID1 As String = "B76A05EF-0798-43E0-BE89-B064295B3A3A"
+        Dim ts1 As Type = Type.GetTypeFromCLSID(New System.Guid(progID1))
+        Dim resourceFile As AcSmFileReference
+        resourceFile = Activator.CreateInstance(ts1)
+
+
+        Dim resources As IAcSmResources = sheetSetDatabase.GetSheetSet().GetResources()
+
+        ' The file reference gets the database as its owner before its folder is set and it is
+        ' added to the resources.
+        resourceFile.InitNew(sheetSetDatabase)
+        resourceFile.SetFileName(resourceLoc)
+        resources.Add(resourceFile)
+    End Sub
+
+End Module
