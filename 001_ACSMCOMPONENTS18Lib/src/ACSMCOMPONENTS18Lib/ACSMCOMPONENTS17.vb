@@ -59,7 +59,7 @@ Namespace ACSMCOMPONENTS18Lib
         ''' ComAliasName only records the type-library name of the parameter. The value is marshaled
         ''' as the enum's underlying integer.
         ''' </summary>
-        Overloads Sub NotifyRegisteredEventHandlers(<[In](), ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As AcSmEvent, <[In](), MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
+        Overloads Sub NotifyRegisteredEventHandlers(<[In](), ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As __MIDL___MIDL_itf_AcSmComponents_0000_0008_0001, <[In](), MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
         Sub UpdateInMemoryDwgHints()
     End Interface
 

@@ -105,7 +105,7 @@ Namespace ACSMCOMPONENTS18Lib
         Sub Unregister(<[In]> ByVal cookie As Integer)
 
         <MethodImpl(MethodImplOptions.InternalCall)> _
-        Sub NotifyRegisteredEventHandlers(<[In]> <ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As AcSmEvent, <[In]> <MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
+        Sub NotifyRegisteredEventHandlers(<[In]> <ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As __MIDL___MIDL_itf_AcSmComponents_0000_0008_0001, <[In]> <MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
 
         <MethodImpl(MethodImplOptions.InternalCall)> _
         Function FindObject(<[In]> <MarshalAs(UnmanagedType.BStr)> ByVal hand As String) As <MarshalAs(UnmanagedType.Interface)> IAcSmPersist
@@ -258,7 +258,7 @@ Namespace ACSMCOMPONENTS18Lib
     <InterfaceType(ComInterfaceType.InterfaceIsIUnknown)> _
     Public Interface IAcSmEvents
         <MethodImpl(MethodImplOptions.InternalCall)> _
-        Sub OnChanged(<[In]> <ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As AcSmEvent, <[In]> <MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
+        Sub OnChanged(<[In]> <ComAliasName("ACSMCOMPONENTS18Lib.AcSmEvent")> ByVal eventcode As __MIDL___MIDL_itf_AcSmComponents_0000_0008_0001, <[In]> <MarshalAs(UnmanagedType.Interface)> ByVal comp As IAcSmPersist)
     End Interface
 
     <ComImport> _
