@@ -3,20 +3,20 @@ Option Compare Text
 Imports System.Windows.Forms
 Imports System.Reflection
 
-Imports ACSMCOMPONENTS19Lib
-Imports AcSmDatabase = ACSMCOMPONENTS19Lib.AcSmDatabase
-Imports AcSmFileReference = ACSMCOMPONENTS19Lib.AcSmFileReference
-Imports AcSmSheetSetMgr = ACSMCOMPONENTS19Lib.AcSmSheetSetMgr
-Imports AcSmComponent = ACSMCOMPONENTS19Lib.AcSmComponent
-Imports AcSmDatabaseLocker = ACSMCOMPONENTS19Lib.AcSmDatabaseLocker
-Imports AcSmSheet = ACSMCOMPONENTS19Lib.AcSmSheet
-Imports AcSmSheetView = ACSMCOMPONENTS19Lib.AcSmSheetView
-Imports AcSmSheetSet = ACSMCOMPONENTS19Lib.AcSmSheetSet
-Imports AcSmSubset = ACSMCOMPONENTS19Lib.AcSmSubset
-Imports AcSmProject = ACSMCOMPONENTS19Lib.AcSmProject
-Imports AcSmCustomPropertyValue = ACSMCOMPONENTS19Lib.AcSmCustomPropertyValue
-Imports IAcSmResources = ACSMCOMPONENTS19Lib.IAcSmResources
-Imports AcSmLockStatus = ACSMCOMPONENTS19Lib.AcSmLockStatus
+Imports ACSMCOMPONENTS18Lib
+Imports AcSmDatabase = ACSMCOMPONENTS18Lib.AcSmDatabase
+Imports AcSmFileReference = ACSMCOMPONENTS18Lib.AcSmFileReference
+Imports AcSmSheetSetMgr = ACSMCOMPONENTS18Lib.AcSmSheetSetMgr
+Imports AcSmComponent = ACSMCOMPONENTS18Lib.AcSmComponent
+Imports AcSmDatabaseLocker = ACSMCOMPONENTS18Lib.AcSmDatabaseLocker
+Imports AcSmSheet = ACSMCOMPONENTS18Lib.AcSmSheet
+Imports AcSmSheetView = ACSMCOMPONENTS18Lib.AcSmSheetView
+Imports AcSmSheetSet = ACSMCOMPONENTS18Lib.AcSmSheetSet
+Imports AcSmSubset = ACSMCOMPONENTS18Lib.AcSmSubset
+Imports AcSmProject = ACSMCOMPONENTS18Lib.AcSmProject
+Imports AcSmCustomPropertyValue = ACSMCOMPONENTS18Lib.AcSmCustomPropertyValue
+Imports IAcSmResources = ACSMCOMPONENTS18Lib.IAcSmResources
+Imports AcSmLockStatus = ACSMCOMPONENTS18Lib.AcSmLockStatus
 Imports System.Runtime.InteropServices
 Imports System.IO
 
