@@ -91,6 +91,7 @@ Public Class ConfigureTests
         Assert.False(KeyExists(r19 & "\\Applications", "5DTools"))
         Assert.True(userData.All(AddressOf Directory.Exists))
     End Sub
+
     ''' <summary>Runs the built program with one argument; /c and /u end the process.</summary>
     Private Sub RunProgram(argument As String)
         Dim info As New ProcessStartInfo("mono", "QUADETRA.exe " & argument) With {

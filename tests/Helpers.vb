@@ -4,27 +4,18 @@ Imports Microsoft.Win32
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' What the tests share: this process's own Mono registry and user data folder, the repository's
-''' folders, and message boxes closed by the test itself.
+''' What the tests share: this process's own Mono registry and user data folder, the folder the
+''' program is built in, and message boxes closed by the test itself.
 ''' </summary>
 Module Helpers
     Public ReadOnly TempRoot As String = Path.Combine(Path.GetTempPath(), "5dtests-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly BinDir As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
-    Public ReadOnly RepoRoot As String = FindRepoRoot()
     Public Const AcadKey As String = "Software\\Autodesk\\AutoCAD"
 
     Sub New()
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(TempRoot, "registry"))
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(TempRoot, "config"))
     End Sub
-
-    Private Function FindRepoRoot() As String
-        Dim dir As String = BinDir
-        Do Until Directory.Exists(Path.Combine(dir, "stubs"))
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Return dir
-    End Function
 
     Private releaseCount As Integer
 
