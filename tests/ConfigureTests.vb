@@ -48,11 +48,14 @@ Public Class ConfigureTests
     Public Sub OkRegistersTickedAndUnregistersUnticked()
         Dim r18 = AddRelease("R18.0", "AutoCAD 2010", True)
         Dim r19 = AddRelease("R19.0", "AutoCAD 2013")
+        AddRelease("R20.0", "AutoCAD 2015", applications:=False)
         Dim frm = OpenWindow()
-        Tick(frm, {"AutoCAD 2013"})
+        Tick(frm, {"AutoCAD 2013", "AutoCAD 2015"})
         Dim boxes = ClosingMessageBoxes(Sub() frm.OK.PerformClick())
 
-        Assert.Equal({"5D.Tools Configuration"}, boxes)
+        Assert.Equal({"Configured 5D.Tools for " & vbCr & "  AutoCAD 2013" & vbCr & vbCr &
+                      "Unconfigured 5D.Tools for " & vbCr & "  AutoCAD 2010" & vbCr & vbCr &
+                      "Could not configure 5D.Tools for " & vbCr & "  AutoCAD 2015" & vbCr}, boxes)
         Assert.True(frm.IsDisposed)
         Dim apps = r19 & "\\Applications"
         Assert.Equal("5D.Tools for AutoCAD - Command Module", ReadValue("DESCRIPTION", apps, "5DTools"))

@@ -39,12 +39,12 @@ Module Helpers
     End Sub
 
     ''' <summary>Adds an AutoCAD release as its setup leaves it, under a new product key, and gives its key.</summary>
-    Public Function AddRelease(release As String, productName As String, Optional configured As Boolean = False) As String
+    Public Function AddRelease(release As String, productName As String, Optional configured As Boolean = False, Optional applications As Boolean = True) As String
         releaseCount += 1
         Dim keyPath As String = AcadKey & "\\" & release & "\\ACAD-" & releaseCount & ":409"
         Using k = Registry.LocalMachine.CreateSubKey(keyPath)
             If productName IsNot Nothing Then k.SetValue("ProductName", productName)
-            k.CreateSubKey(If(configured, "Applications\\5DTools", "Applications")).Close()
+            If applications Then k.CreateSubKey(If(configured, "Applications\\5DTools", "Applications")).Close()
         End Using
         Return keyPath
     End Function
@@ -72,14 +72,17 @@ Module Helpers
         Return OpenKey(keyPath, subKeys) IsNot Nothing
     End Function
 
-    ''' <summary>Runs action and closes each modal box it shows, giving their captions.</summary>
+    ''' <summary>
+    ''' Runs action and closes each message box it shows, giving their texts (Mono's message box
+    ''' keeps its text in msgbox_text).
+    ''' </summary>
     Public Function ClosingMessageBoxes(action As Action) As List(Of String)
-        Dim captions As New List(Of String)
+        Dim texts As New List(Of String)
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                        If f.Modal Then
-                                           captions.Add(f.Text)
+                                           texts.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                                            f.Close()
                                        End If
                                    Next
@@ -87,6 +90,6 @@ Module Helpers
             t.Start()
             action()
         End Using
-        Return captions
+        Return texts
     End Function
 End Module

@@ -10,7 +10,7 @@ Public Class SheetSetTests
             Concat(layouts.Select(Function(l) "Layout=" & l)))
     End Sub
 
-    ''' <summary>Runs 5DSHEETSET as AutoCAD does, answering its prompts; gives the message boxes' captions.</summary>
+    ''' <summary>Runs 5DSHEETSET as AutoCAD does, answering its prompts; gives the message boxes' texts.</summary>
     Private Function RunCommand(setName As String, dwgFolder As String) As List(Of String)
         Console.SetIn(New StringReader(setName & " " & dwgFolder & vbLf))
         Return ClosingMessageBoxes(Sub() QUADETRA.Commands.C5dSheetSetCommand())
@@ -40,7 +40,7 @@ Public Class SheetSetTests
         ' "?1-" numbers sort with their digits 5-6 turned round, but for "?1-000".
         Assert.Equal({"Key|Key plan", "b|Details", "Pump_Room_1|Plan", "Pump_Room_1|Sections"}, Sheets(mechanical))
         Dim sheet = mechanical.Elements("Sheet").Last()
-        Assert.Equal({"Pump_Room_1", "a desc", "Sections", Path.Combine(folder, "a.dwg")}, {sheet.@name, sheet.@desc, sheet.@number, sheet.@drawing})
+        Assert.Equal({"Pump_Room_1", "a desc", "M1-0203", Path.Combine(folder, "a.dwg")}, {sheet.@name, sheet.@desc, sheet.@number, sheet.@drawing})
         Assert.Equal({"Site|Site plan"}, Sheets(dst))
         Assert.Equal({folder}, dst.Elements("ResourceLocation").Select(Function(r) r.Value))
 
@@ -50,8 +50,17 @@ Public Class SheetSetTests
     End Sub
 
     <Fact>
+    Public Sub CancelledOrEmptyAnswerCreatesNothing()
+        Directory.CreateDirectory(folder)
+        WriteDrawing("a", "Plan", "Mechanical", "M1-0203", "Plan")
+        Assert.Empty(RunCommand("", folder))
+        Assert.Empty(RunCommand("Plant", ChrW(27)))
+        Assert.Empty(Directory.GetFiles(folder, "*.dst"))
+    End Sub
+
+    <Fact>
     Public Sub MissingFolderShowsOneErrorAndWritesNothing()
-        Assert.Single(RunCommand("Plant", folder))
+        Assert.StartsWith(">> ERROR in aSheetSets18.CreateSheetSet", Assert.Single(RunCommand("Plant", folder)))
         Assert.False(File.Exists(Path.Combine(folder, "Plant.dst")))
     End Sub
 End Class

@@ -32,21 +32,25 @@ Public Module ConfigForAcad
     ''' configured stays configured only while checked.
     ''' </summary>
     Public Sub configApps()
-        Dim msg, msg1, msg2 As String
+        Dim msg, msg1, msg2, msg3 As String
         Dim myApp As acApp
         Dim lvi As ListViewItem
 
         msg = ""
         msg1 = ""
         msg2 = ""
+        msg3 = ""
         For Each lvi In ConfigForm.AppList.Items
 
             ' Tag holds a copy of the acApp made in fillAppList, so isConfigured reflects the
             ' registry at that time.
             myApp = lvi.Tag
             If lvi.Checked Then
-                Call configPlugin(myApp)
-                msg1 = msg1 & "  " & myApp.name & vbCr
+                If configPlugin(myApp) Then
+                    msg1 = msg1 & "  " & myApp.name & vbCr
+                Else
+                    msg3 = msg3 & "  " & myApp.name & vbCr
+                End If
 
             Else
                 Call unconfigPlugin(myApp)
@@ -58,9 +62,11 @@ Public Module ConfigForAcad
         If msg1 <> "" Then msg = msg & "Configured 5D.Tools for " & vbCr & msg1
         If msg1 <> "" And msg2 <> "" Then msg = msg & vbCr
         If msg2 <> "" Then msg = msg & "Unconfigured 5D.Tools for " & vbCr & msg2
+        If msg <> "" And msg3 <> "" Then msg = msg & vbCr
+        If msg3 <> "" Then msg = msg & "Could not configure 5D.Tools for " & vbCr & msg3
         ' With no release checked, the user data folders are deleted too, even when none was
         ' configured before.
-        If msg1 = "" Then Call removeUserData()
+        If msg1 = "" And msg3 = "" Then Call removeUserData()
 
         If msg <> "" Then MsgBox(msg, MsgBoxStyle.OkOnly, "5D.Tools Configuration")
 
@@ -121,6 +127,7 @@ Public Module ConfigForAcad
                                 ' A release counts as configured when the 5DTools key exists; the
                                 ' SheetSet key is not checked.
                                 isConfigured = Not tmpKey Is Nothing
+                                If isConfigured Then tmpKey.Close()
                                 ' Clears the reused structure so no field carries over from the
                                 ' previous release.
                                 myAcApp = Nothing
@@ -137,7 +144,7 @@ Public Module ConfigForAcad
             Next
         End If
     End Sub
-    Private Sub configPlugin(ByVal a As acApp)
+    Private Function configPlugin(ByVal a As acApp) As Boolean
         On Error Resume Next
         Dim keyAcad, relStr, verStr, plugName, plugDescr, plugFile, commands(), appFolder As String
         verStr = Mid(a.release, 2, 2) ' R19.0 -> 19, R18.2 -> 18
@@ -159,15 +166,15 @@ Public Module ConfigForAcad
                                 "5DDWG", "-5DDWG",
                                 "5DSECTION", "-5DSECTION",
                                 "5DEXPORT"}
-        Call registerPlugin(keyAcad, plugName, plugDescr, plugFile, commands)
+        configPlugin = registerPlugin(keyAcad, plugName, plugDescr, plugFile, commands)
 
         '*** For 5D.Tools Sheet Set AutoCAD
         plugName = "5DToolsSheetSet"
         plugDescr = "5D.Tools for AutoCAD - SheetSet Command Module"
         plugFile = appFolder & "Bin" & Path.DirectorySeparatorChar & "5DSheetSet" & verStr & relStr & ".dll"
         commands = New String() {"5DSHEETSET"}
-        Call registerPlugin(keyAcad, plugName, plugDescr, plugFile, commands)
-    End Sub
+        configPlugin = configPlugin And registerPlugin(keyAcad, plugName, plugDescr, plugFile, commands)
+    End Function
     Private Sub unconfigPlugin(ByVal a As acApp)
         On Error Resume Next
         '*** For 5D.Tools AutoCAD
@@ -184,7 +191,7 @@ Public Module ConfigForAcad
         Dim cs As String
 
         ' Writes under HKEY_LOCAL_MACHINE with write access; if the open fails, every later step
-        ' errors and is skipped silently.
+        ' errors and is skipped, and False is returned.
         myKey = Registry.LocalMachine.OpenSubKey(AppPath, RegistryKeyPermissionCheck.ReadWriteSubTree)
         Dim myPlug As RegistryKey = myKey.CreateSubKey(plugName)
         myPlug.SetValue("DESCRIPTION", plugDescr, RegistryValueKind.String)
@@ -197,7 +204,10 @@ Public Module ConfigForAcad
         For Each cs In commands
             myCommands.SetValue(cs, cs, RegistryValueKind.String)
         Next
-
+        myCommands.Close()
+        myPlug.Close()
+        myKey.Close()
+        Return Err.Number = 0
     End Function
     Public Function unregisterPlugin(ByVal AppPath As String, ByVal plugName As String) As Boolean
         On Error Resume Next
@@ -207,7 +217,7 @@ Public Module ConfigForAcad
         ' Removes the module key with all its subkeys; a missing key raises an error that is
         ' ignored.
         key.DeleteSubKeyTree(plugName)
-
+        key.Close()
     End Function
 
     ''' <summary>

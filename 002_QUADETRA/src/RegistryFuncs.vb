@@ -11,15 +11,17 @@ Public Module RegistryFuncs
     End Function
 
     Public Function GetSubKeys(ByVal keyPath As String) As String()
-        Dim myKey As RegistryKey = GetKey(keyPath)
-        If myKey Is Nothing Then Return Nothing
-        Return myKey.GetSubKeyNames()
+        Using myKey As RegistryKey = GetKey(keyPath)
+            If myKey Is Nothing Then Return Nothing
+            Return myKey.GetSubKeyNames()
+        End Using
     End Function
 
     Public Function GetKeyValue(ByVal keyPath As String, ByVal valueName As String) As String
-        Dim myKey As RegistryKey = GetKey(keyPath)
-        If myKey Is Nothing Then Return Nothing
-        Return myKey.GetValue(valueName)
+        Using myKey As RegistryKey = GetKey(keyPath)
+            If myKey Is Nothing Then Return Nothing
+            Return myKey.GetValue(valueName)
+        End Using
     End Function
 
     ''' <summary>
@@ -28,8 +30,9 @@ Public Module RegistryFuncs
     Public Function ReadSoftwareKeyValue(ByVal subPath As String, ByVal valueName As String, ByVal bit As Integer) As String
         Dim view As RegistryView = RegistryView.Registry32
         If bit = 64 Then view = RegistryView.Registry64
-        Dim myKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, view).OpenSubKey("SOFTWARE\\" & subPath)
-        If myKey Is Nothing Then Return Nothing
-        Return myKey.GetValue(valueName)
+        Using myKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, view).OpenSubKey("SOFTWARE\\" & subPath)
+            If myKey Is Nothing Then Return Nothing
+            Return myKey.GetValue(valueName)
+        End Using
     End Function
 End Module

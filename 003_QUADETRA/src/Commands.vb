@@ -23,10 +23,12 @@ Public Class Commands
         promptOptions.AllowSpaces = False
         Dim setName As Autodesk.AutoCAD.EditorInput.PromptResult = _
                   ed.GetString(promptOptions)
+        If setName.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse setName.StringResult = "" Then Exit Sub
         promptOptions.Message = "" & vbLf & "Drawing folder:"
         promptOptions.AllowSpaces = False
         Dim folderName As Autodesk.AutoCAD.EditorInput.PromptResult = _
                 ed.GetString(promptOptions)
+        If folderName.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse folderName.StringResult = "" Then Exit Sub
         Dim fold As String = folderName.StringResult
         Dim nameSet As String = setName.StringResult
         SheetList.CreateSheetSetForFolder(nameSet, fold)

@@ -88,9 +88,8 @@ ErrorTrap:
             MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
-        ' Resume Next continues with the statement after the one that failed. Later steps still
-        ' run, so the function can still return True after an error.
-        Resume Next
+        ' No later step runs on a sheet set that was not created.
+        Return False
     End Function
 
     ''' <summary>
@@ -125,7 +124,7 @@ ErrorTrap:
             MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
-        Resume Next
+        Return False
     End Function
 
     Function [shtsAddSheet](subsetname As [String], title As [String], desc As [String], number As [String],

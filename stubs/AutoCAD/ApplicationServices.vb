@@ -30,17 +30,18 @@ Namespace Autodesk.AutoCAD.EditorInput
     Public Class Editor
         ''' <summary>
         ''' Writes the prompt and reads the answer from standard input up to Enter, or up to a space
-        ''' where spaces are not allowed.
+        ''' where spaces are not allowed. Escape cancels the prompt.
         ''' </summary>
         Public Function GetString(options As PromptStringOptions) As PromptResult
             Console.Write(options.Message)
             Dim answer As New StringBuilder()
             Do
                 Dim c As Integer = Console.In.Read()
+                If c = 27 Then Return New PromptResult(PromptStatus.Cancel, "")
                 If c = -1 OrElse c = 10 OrElse (c = 32 AndAlso Not options.AllowSpaces) Then Exit Do
                 If c <> 13 Then answer.Append(ChrW(c))
             Loop
-            Return New PromptResult(answer.ToString())
+            Return New PromptResult(PromptStatus.OK, answer.ToString())
         End Function
     End Class
 
@@ -53,11 +54,18 @@ Namespace Autodesk.AutoCAD.EditorInput
         Public Property AllowSpaces As Boolean
     End Class
 
+    Public Enum PromptStatus
+        OK
+        Cancel
+    End Enum
+
     Public Class PromptResult
-        Friend Sub New(stringResult As String)
+        Friend Sub New(status As PromptStatus, stringResult As String)
+            Me.Status = status
             Me.StringResult = stringResult
         End Sub
 
+        Public ReadOnly Property Status As PromptStatus
         Public ReadOnly Property StringResult As String
     End Class
 End Namespace

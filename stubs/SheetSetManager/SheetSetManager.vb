@@ -1,7 +1,8 @@
 ' A plain stand-in for AutoCAD's Sheet Set Manager, a COM server that can't be had here: the classes
 ' that the plug-ins create and the objects those hand out, with the members the plug-ins call. It is
 ' compiled into the ACSMCOMPONENTS18Lib interop assembly, beside the CoClass interfaces it serves.
-' A database keeps its sheet set in memory; unlocked with commit, it writes it to its file as XML:
+' A database writes its empty sheet set to its file when it is created, then keeps the set in memory;
+' unlocked with commit, it writes it to its file again. The file is XML:
 '   <SheetSet name desc>, holding in order <Subset name desc newSheetLocation> (with its sheets inside)
 '   and <Sheet name desc title number drawing layout>, then one <ResourceLocation> a resource location.
 ' Members that no caller uses throw NotImplementedException.
@@ -18,6 +19,7 @@ Namespace ACSMCOMPONENTS18Lib
             If FindOpenDatabase(filename) IsNot Nothing Then Throw New InvalidOperationException("The sheet set is open already: " & filename)
             Dim db As New AcSmDatabaseClass()
             db.SetFileName(filename)
+            DirectCast(db.GetSheetSet(), AcSmSheetSetClass).ToXml().Save(filename)
             openDatabases.Add(db)
             Return db
         End Function

@@ -14,10 +14,12 @@ Public Class Commands
         Dim sgr As New PromptStringOptions(vbLf & "SheetSet name:")
         sgr.AllowSpaces = False
         Dim sgr_result As PromptResult = ed.GetString(sgr)
+        If sgr_result.Status <> PromptStatus.OK OrElse sgr_result.StringResult = "" Then Exit Sub
 
         Dim fgr As New PromptStringOptions(vbLf & "Drawing folder:")
         fgr.AllowSpaces = False
         Dim fgr_result As PromptResult = ed.GetString(fgr)
+        If fgr_result.Status <> PromptStatus.OK OrElse fgr_result.StringResult = "" Then Exit Sub
 
         Dim sheetset_name As String = sgr_result.StringResult
         Dim folder As String = fgr_result.StringResult

@@ -74,12 +74,12 @@ Public Module SheetList
                 End If
             Next
             For Each sh In sheets
-                aSheetSets18.shtsAddSheet(sh.subsetname, sh.dwgTitle, sh.dwgDesc, sh.layoutname, sh.filename, sh.layoutname)
+                aSheetSets18.shtsAddSheet(sh.subsetname, sh.dwgTitle, sh.dwgDesc, sh.dwgCode, sh.filename, sh.layoutname)
             Next
             aSheetSets18.shtsAddResourceFileLocation(folder)
             aSheetSets18.CloseSheetSet()
         End If
-        Dim dsFile As String = Path.GetDirectoryName(folder) & Path.DirectorySeparatorChar & name & ".ds$"
+        Dim dsFile As String = Path.Combine(folder, name & ".ds$")
         If File.Exists(dsFile) Then File.Delete(dsFile)
         Exit Sub
 ERR_:
@@ -180,7 +180,7 @@ ERR_:
             ' reversing their sort order. Codes starting "?1-000" keep theirs. If those digits are
             ' not numeric, CInt fails and DWGNR stays unchanged.
             If DWGNR Like "?1-*" AndAlso Not DWGNR Like "?1-000*" Then
-                DWGNR = Left(DWGNR, 4) & (99 - CInt(Mid(DWGNR, 5, 2))) & Mid(DWGNR, 7)
+                DWGNR = Left(DWGNR, 4) & Format(99 - CInt(Mid(DWGNR, 5, 2)), "00") & Mid(DWGNR, 7)
             End If
 
             For li As Integer = 0 To dwgdb.layouts.count - 1
@@ -189,8 +189,8 @@ ERR_:
                 If Not layout.Name = "Model" Then
                     Dim tmp As New c5dSheet
                     tmp.filename = filename
-                    ' The altered number is used only for sorting; the raw code is kept in
-                    ' dwgCode.
+                    ' The altered number is used only for sorting; the raw code in dwgCode
+                    ' becomes the sheet number.
                     tmp.dwgnr = DWGNR
                     tmp.dwgCode = GetValidString(dwgCode)
                     tmp.dwgTitle = GetValidString(dwgTitle)

@@ -56,8 +56,8 @@ Friend Module aSheetSets18
         mySubSets.Clear()
         Return True
 
-' Each handler clears the error and resumes at the statement after the one that failed, so the
-' function goes on instead of stopping.
+' Each handler clears the error. This one and shtsAddSubset's then return False; the others resume
+' at the statement after the one that failed, so the function goes on instead of stopping.
 ErrorHandler:
         Dim s As String = "(" & Err.Number & ")  " &
               Replace(Err.Description, vbLf, " - ")
@@ -70,7 +70,7 @@ ErrorHandler:
                     "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
-        Resume Next
+        Return False
     End Function
 
     Private Function GetOpenSheetset(file As String) As IAcSmDatabase
@@ -105,7 +105,7 @@ ErrorHandler:
                     "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
-        Resume Next
+        Return False
     End Function
 
     Function shtsAddSheet(subsetname As String, title As String, desc As String, number As String, filename As String, layout As String) As Boolean
