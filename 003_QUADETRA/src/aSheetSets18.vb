@@ -50,10 +50,10 @@ Module aSheetSets18
     Function CreateSheetSet(file As [String], name As [String], desc As [String]) As Boolean
         On Error GoTo ErrorTrap
         'Create the instance of the AcSmSheetSetMgr object.
-        Const progID As String = "7889CD73-6054-42B8-A3A3-12FEA1BE42A4"
+        Const sheetSetMgrClassID As String = "7889CD73-6054-42B8-A3A3-12FEA1BE42A4"
         ' The Sheet Set Manager is created from its class ID at run time.
-        Dim ts As Type = Type.GetTypeFromCLSID(New System.Guid(progID))
-        oSSMgr = Activator.CreateInstance(ts)
+        Dim sheetSetMgrType As Type = Type.GetTypeFromCLSID(New System.Guid(sheetSetMgrClassID))
+        oSSMgr = Activator.CreateInstance(sheetSetMgrType)
         If oSSMgr Is Nothing Then
             MsgBox("Could not create Sheet Set Manager")
             Return False

@@ -92,19 +92,19 @@ Module caSheets19
                                     strDesc As [String], strNumber As [String],
                                     strFileName As [String], strLayout As [String]) As AcSmSheet
         ' The three objects are created from their class IDs at run time.
-        Const progID1 As String = "67216A8C-511A-42F1-8129-A4831F29CAF3" ' subset
-        Const progID2 As String = "E519390B-4446-42A2-8DC6-831C23A7B39B" ' database
-        Const progID3 As String = "76C3138F-E2FC-4905-977E-4032E827EF64" ' layout reference
+        Const subsetClassID As String = "67216A8C-511A-42F1-8129-A4831F29CAF3"
+        Const databaseClassID As String = "E519390B-4446-42A2-8DC6-831C23A7B39B"
+        Const layoutRefClassID As String = "76C3138F-E2FC-4905-977E-4032E827EF64"
         Dim oNewSheet As AcSmSheet
-        Dim ts1 As Type = Type.GetTypeFromCLSID(New System.Guid(progID1))
+        Dim subsetType As Type = Type.GetTypeFromCLSID(New System.Guid(subsetClassID))
         Dim oSubset As AcSmSubset
-        oSubset = Activator.CreateInstance(ts1)
-        Dim ts2 As Type = Type.GetTypeFromCLSID(New System.Guid(progID2))
+        oSubset = Activator.CreateInstance(subsetType)
+        Dim databaseType As Type = Type.GetTypeFromCLSID(New System.Guid(databaseClassID))
         Dim db As AcSmDatabase
-        db = Activator.CreateInstance(ts2)
-        Dim ts3 As Type = Type.GetTypeFromCLSID(New System.Guid(progID3))
+        db = Activator.CreateInstance(databaseType)
+        Dim layoutRefType As Type = Type.GetTypeFromCLSID(New System.Guid(layoutRefClassID))
         Dim oLayout As AcSmAcDbLayoutReference
-        oLayout = Activator.CreateInstance(ts3)
+        oLayout = Activator.CreateInstance(layoutRefType)
 
         '' Find the drawing and the layout within a drawing
         ' Create a layout reference object
@@ -154,10 +154,10 @@ Module caSheets19
     ' Add a Resource File Location to the Sheet Set
     Public Sub AddResourceFileLocation(sheetSetDatabase As AcSmDatabase, resourceLoc As String)
         ' Add resource info to Sheet Set
-        Const progID1 As String = "B76A05EF-0798-43E0-BE89-B064295B3A3A"
-        Dim ts1 As Type = Type.GetTypeFromCLSID(New System.Guid(progID1))
+        Const fileRefClassID As String = "B76A05EF-0798-43E0-BE89-B064295B3A3A"
+        Dim fileRefType As Type = Type.GetTypeFromCLSID(New System.Guid(fileRefClassID))
         Dim resourceFile As AcSmFileReference
-        resourceFile = Activator.CreateInstance(ts1)
+        resourceFile = Activator.CreateInstance(fileRefType)
 
 
         Dim resources As IAcSmResources = sheetSetDatabase.GetSheetSet().GetResources()
