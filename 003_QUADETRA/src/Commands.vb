@@ -21,16 +21,16 @@ Public Class Commands
         ' With spaces disallowed, a space ends the input just as Enter does, so neither the name
         ' nor the folder can contain spaces.
         promptOptions.AllowSpaces = False
-        Dim setName As Autodesk.AutoCAD.EditorInput.PromptResult = _
+        Dim nameResult As Autodesk.AutoCAD.EditorInput.PromptResult = _
                   ed.GetString(promptOptions)
-        If setName.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse setName.StringResult = "" Then Exit Sub
+        If nameResult.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse nameResult.StringResult = "" Then Exit Sub
         promptOptions.Message = "" & vbLf & "Drawing folder:"
         promptOptions.AllowSpaces = False
-        Dim folderName As Autodesk.AutoCAD.EditorInput.PromptResult = _
+        Dim folderResult As Autodesk.AutoCAD.EditorInput.PromptResult = _
                 ed.GetString(promptOptions)
-        If folderName.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse folderName.StringResult = "" Then Exit Sub
-        Dim fold As String = folderName.StringResult
-        Dim nameSet As String = setName.StringResult
-        SheetList.CreateSheetSetForFolder(nameSet, fold)
+        If folderResult.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse folderResult.StringResult = "" Then Exit Sub
+        Dim folder As String = folderResult.StringResult
+        Dim sheetSetName As String = nameResult.StringResult
+        SheetList.CreateSheetSetForFolder(sheetSetName, folder)
     End Sub
 End Class

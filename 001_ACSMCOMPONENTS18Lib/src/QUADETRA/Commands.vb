@@ -11,20 +11,20 @@ Public Class Commands
 
         ' With AllowSpaces off, a space ends input as Enter does, so the name and the folder
         ' cannot contain spaces.
-        Dim sgr As New PromptStringOptions(vbLf & "SheetSet name:")
-        sgr.AllowSpaces = False
-        Dim sgr_result As PromptResult = ed.GetString(sgr)
-        If sgr_result.Status <> PromptStatus.OK OrElse sgr_result.StringResult = "" Then Exit Sub
+        Dim nameOptions As New PromptStringOptions(vbLf & "SheetSet name:")
+        nameOptions.AllowSpaces = False
+        Dim nameResult As PromptResult = ed.GetString(nameOptions)
+        If nameResult.Status <> PromptStatus.OK OrElse nameResult.StringResult = "" Then Exit Sub
 
-        Dim fgr As New PromptStringOptions(vbLf & "Drawing folder:")
-        fgr.AllowSpaces = False
-        Dim fgr_result As PromptResult = ed.GetString(fgr)
-        If fgr_result.Status <> PromptStatus.OK OrElse fgr_result.StringResult = "" Then Exit Sub
+        Dim folderOptions As New PromptStringOptions(vbLf & "Drawing folder:")
+        folderOptions.AllowSpaces = False
+        Dim folderResult As PromptResult = ed.GetString(folderOptions)
+        If folderResult.Status <> PromptStatus.OK OrElse folderResult.StringResult = "" Then Exit Sub
 
-        Dim sheetset_name As String = sgr_result.StringResult
-        Dim folder As String = fgr_result.StringResult
+        Dim sheetSetName As String = nameResult.StringResult
+        Dim folder As String = folderResult.StringResult
 
-        SheetList.CreateSheetSetForFolder(sheetset_name, folder)
+        SheetList.CreateSheetSetForFolder(sheetSetName, folder)
     End Sub
 
 End Class
