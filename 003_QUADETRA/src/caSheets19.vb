@@ -46,7 +46,7 @@ Module caSheets19
     Public Function CreateSubset(oSheetDb As AcSmDatabase, strName As [String], strDesc As [String], _
                                   Optional strNewSheetLocation As [String] = "", Optional strNewSheetDWTLocation As [String] = "", Optional strNewSheetDWTLayout As [String] = "", Optional bPromptForDWT As Boolean = False) As AcSmSubset
         ' Create the subset
-        Dim oSubSet As AcSmSubset = DirectCast(oSheetDb.GetSheetSet().CreateSubset(strName, strDesc), AcSmSubset)
+        Dim oSubSet As AcSmSubset = oSheetDb.GetSheetSet().CreateSubset(strName, strDesc)
 
         ' If there is a drawing file associated with the database then set the location new sheets to be the same location
         Dim sDrawDir As [String] = Mid(oSheetDb.GetFileName(), 1, InStrRev(oSheetDb.GetFileName(), IO.Path.DirectorySeparatorChar))

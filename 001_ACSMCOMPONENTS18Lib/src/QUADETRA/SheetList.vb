@@ -147,7 +147,6 @@ ERR_:
             Next
 
             If dwgdb Is Nothing Then
-                db = New Object
                 ' The ProgID needs the two-character version taken in GetAcadApplication.
                 db = myApp.GetInterfaceObject("ObjectDBX.AxDbDocument." & acadVersion)
                 db.Open(filename)

@@ -118,8 +118,7 @@ ErrorHandler:
             mySet = oDb
         End If
 
-        Dim sheet As AcSmSheet
-        sheet = caSheets18.ImportASheet(mySet, title, desc, number, filename, layout)
+        caSheets18.ImportASheet(mySet, title, desc, number, filename, layout)
         Return True
 
 ErrorHandler:
