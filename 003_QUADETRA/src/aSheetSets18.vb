@@ -84,8 +84,8 @@ ErrorTrap:
         If currentMsg <> msg Then
             msg = currentMsg
 
-            Dim x As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         ' No later step runs on a sheet set that was not created.
@@ -120,8 +120,8 @@ ErrorTrap:
         Dim currentMsg As String = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
-            Dim x As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         Return False
@@ -145,8 +145,8 @@ ErrorTrap:
         Dim currentMsg As [String] = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
-            Dim x As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         Resume Next
@@ -163,8 +163,8 @@ ErrorTrap:
         Dim currentMsg As [String] = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
-            Dim x As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         Resume Next
@@ -184,8 +184,8 @@ ErrorTrap:
         Dim currentMsg As [String] = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
-            Dim x As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & x.DeclaringType.Name & "." & x.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         Resume Next

@@ -88,8 +88,8 @@ ERR_:
         ' Only a message that differs from the previous one is shown, even across calls.
         If errMsg <> msg Then
             msg = errMsg
-            Dim mi As MethodBase = MethodBase.GetCurrentMethod()
-            MsgBox(">> ERROR in " & mi.DeclaringType.Name & "." & mi.Name & ": " & vbTab & msg)
+            Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
+            MsgBox(">> ERROR in " & currMethod.DeclaringType.Name & "." & currMethod.Name & ": " & vbTab & msg)
         End If
         Err.Clear()
         ' Execution continues after the failing statement, so one error does not stop the rest.
