@@ -47,7 +47,7 @@ Module aSheetSets18
 
 
     '' Create a Sheet Set Database -- Function 
-    Function CreateSheetSet(file As [String], name As [String], desc As [String]) As Boolean
+    Function CreateSheetSet(file As String, name As String, desc As String) As Boolean
         On Error GoTo ErrorTrap
         'Create the instance of the AcSmSheetSetMgr object.
         Const sheetSetMgrClassID As String = "7889CD73-6054-42B8-A3A3-12FEA1BE42A4"
@@ -96,7 +96,7 @@ ErrorTrap:
     ''' Any error from FindOpenDatabase makes this return Nothing, which the caller treats the same
     ''' as no open sheet set.
     ''' </summary>
-    Private Function GetOpenSheetset(file As [String]) As IAcSmDatabase
+    Private Function GetOpenSheetset(file As String) As IAcSmDatabase
         On Error Resume Next
         Return oSSMgr.FindOpenDatabase(file)
     End Function
@@ -104,7 +104,7 @@ ErrorTrap:
     ''' <summary>
     ''' Each call adds a new list entry, even when the name is already in the list.
     ''' </summary>
-    Function [shtsAddSubset](name As [String], desc As [String]) As Boolean
+    Function shtsAddSubset(name As String, desc As String) As Boolean
         On Error GoTo ErrorTrap
         '' Create a sub set of the database
         Dim subset As AcSmSubset = CreateSubset(oDb, name, desc)
@@ -127,8 +127,8 @@ ErrorTrap:
         Return False
     End Function
 
-    Function [shtsAddSheet](subsetname As [String], title As [String], desc As [String], number As [String],
-                             filename As [String], layout As [String]) As Boolean
+    Function shtsAddSheet(subsetname As String, title As String, desc As String, number As String,
+                             filename As String, layout As String) As Boolean
         On Error GoTo ErrorTrap
         ' add a new sheet
         Dim oComp As IAcSmComponent = Nothing
@@ -141,8 +141,8 @@ ErrorTrap:
         Return True
 
 ErrorTrap:
-        Dim newMsg As [String] = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
-        Dim currentMsg As [String] = ">> ERROR: " & newMsg
+        Dim newMsg As String = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
+        Dim currentMsg As String = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
             Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
@@ -152,15 +152,15 @@ ErrorTrap:
         Resume Next
     End Function
 
-    Function [shtsAddResourceFileLocation](folder As [String]) As Boolean
+    Function shtsAddResourceFileLocation(folder As String) As Boolean
         On Error GoTo ErrorTrap
         ' add a resource location to the database
         AddResourceFileLocation(oDb, folder)
         Return True
 
 ErrorTrap:
-        Dim newMsg As [String] = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
-        Dim currentMsg As [String] = ">> ERROR: " & newMsg
+        Dim newMsg As String = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
+        Dim currentMsg As String = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
             Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()
@@ -171,7 +171,7 @@ ErrorTrap:
     End Function
 
     'Close existing sheet set
-    Function [CloseSheetSet]() As Boolean
+    Function CloseSheetSet() As Boolean
         On Error GoTo ErrorTrap
         ' close the sheetset database
         UnlockDatabase(oDb)
@@ -180,8 +180,8 @@ ErrorTrap:
         Return True
 
 ErrorTrap:
-        Dim newMsg As [String] = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
-        Dim currentMsg As [String] = ">> ERROR: " & newMsg
+        Dim newMsg As String = ("(" & Err.Number & ")  " & Replace(Err.Description, vbLf, " - "))
+        Dim currentMsg As String = ">> ERROR: " & newMsg
         If currentMsg <> msg Then
             msg = currentMsg
             Dim currMethod As MethodBase = MethodBase.GetCurrentMethod()

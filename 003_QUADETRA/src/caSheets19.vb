@@ -43,13 +43,13 @@ Module caSheets19
     End Function
 
     ' Create a Subset in controlled database
-    Public Function CreateSubset(oSheetDb As AcSmDatabase, strName As [String], strDesc As [String], _
-                                  Optional strNewSheetLocation As [String] = "", Optional strNewSheetDWTLocation As [String] = "", Optional strNewSheetDWTLayout As [String] = "", Optional bPromptForDWT As Boolean = False) As AcSmSubset
+    Public Function CreateSubset(oSheetDb As AcSmDatabase, strName As String, strDesc As String, _
+                                  Optional strNewSheetLocation As String = "", Optional strNewSheetDWTLocation As String = "", Optional strNewSheetDWTLayout As String = "", Optional bPromptForDWT As Boolean = False) As AcSmSubset
         ' Create the subset
         Dim oSubSet As AcSmSubset = oSheetDb.GetSheetSet().CreateSubset(strName, strDesc)
 
         ' If there is a drawing file associated with the database then set the location new sheets to be the same location
-        Dim sDrawDir As [String] = Mid(oSheetDb.GetFileName(), 1, InStrRev(oSheetDb.GetFileName(), IO.Path.DirectorySeparatorChar))
+        Dim sDrawDir As String = Mid(oSheetDb.GetFileName(), 1, InStrRev(oSheetDb.GetFileName(), IO.Path.DirectorySeparatorChar))
 
         ' Set the New Sheet Location
         Dim oNewSheetLocation As IAcSmFileReference = oSubSet.GetNewSheetLocation()
@@ -88,9 +88,9 @@ Module caSheets19
 
     '' Import a new Sheet - Function
     ' The component could be a subset or  the database
-    Public Function [ImportASheet](oComp As IAcSmComponent, strTitle As [String],
-                                    strDesc As [String], strNumber As [String],
-                                    strFileName As [String], strLayout As [String]) As AcSmSheet
+    Public Function ImportASheet(oComp As IAcSmComponent, strTitle As String,
+                                    strDesc As String, strNumber As String,
+                                    strFileName As String, strLayout As String) As AcSmSheet
         ' The three objects are created from their class IDs at run time.
         Const subsetClassID As String = "67216A8C-511A-42F1-8129-A4831F29CAF3"
         Const databaseClassID As String = "E519390B-4446-42A2-8DC6-831C23A7B39B"
