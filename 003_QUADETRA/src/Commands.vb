@@ -17,14 +17,14 @@ Public Class Commands
         On Error Resume Next
         Dim ed As Autodesk.AutoCAD.EditorInput.Editor = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
         Dim promptOptions = New Autodesk.AutoCAD.EditorInput.PromptStringOptions( _
-                  "" & vbLf & "SheetSet name:")
+                  vbLf & "SheetSet name:")
         ' With spaces disallowed, a space ends the input just as Enter does, so neither the name
         ' nor the folder can contain spaces.
         promptOptions.AllowSpaces = False
         Dim nameResult As Autodesk.AutoCAD.EditorInput.PromptResult = _
                   ed.GetString(promptOptions)
         If nameResult.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK OrElse nameResult.StringResult = "" Then Exit Sub
-        promptOptions.Message = "" & vbLf & "Drawing folder:"
+        promptOptions.Message = vbLf & "Drawing folder:"
         promptOptions.AllowSpaces = False
         Dim folderResult As Autodesk.AutoCAD.EditorInput.PromptResult = _
                 ed.GetString(promptOptions)
