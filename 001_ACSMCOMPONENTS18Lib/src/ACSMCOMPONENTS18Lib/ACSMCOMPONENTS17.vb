@@ -7,20 +7,20 @@ Imports System.Runtime.InteropServices
 Namespace ACSMCOMPONENTS18Lib
 
     ''' <summary>
-    ''' Declared IUnknown-based (InterfaceType 1), so the runtime calls members by vtable slot in
+    ''' Declared IUnknown-based, so the runtime calls members by vtable slot in
     ''' declaration order. Interop does not lay out inherited COM members, so the base members are
     ''' declared again here, in base order, ahead of the subset's own members. Reordering, inserting
     ''' or dropping a line shifts every later slot and calls the wrong native method.
     ''' </summary>
-    <ComImport(), InterfaceType(CShort(1)), Guid("1824AE6E-799D-4A00-8033-3F08282081E3")> _
+    <ComImport(), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), Guid("1824AE6E-799D-4A00-8033-3F08282081E3")> _
     Public Interface IAcSmSubset
         Inherits IAcSmComponent
 
         ''' <summary>
-        ''' TypeLibFunc 64 is FHidden, which only hides the member from browsers. It still takes a
+        ''' FHidden only hides the member from browsers. It still takes a
         ''' vtable slot, so it must stay in place.
         ''' </summary>
-        <TypeLibFunc(CShort(64))> Function GetClassID() As Guid
+        <TypeLibFunc(TypeLibFuncFlags.FHidden)> Function GetClassID() As Guid
         Function GetIsDirty() As Boolean
         Sub Load(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
         Sub Save(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
@@ -67,7 +67,7 @@ Namespace ACSMCOMPONENTS18Lib
     ''' This interface inherits nothing, so its slots start right after IUnknown. It is reached by
     ''' casting an existing COM object, which performs a QueryInterface against this Guid.
     ''' </summary>
-    <ComImport(), Guid("8F924533-505F-40F6-B01E-D61152664105"), InterfaceType(CShort(1))> _
+    <ComImport(), Guid("8F924533-505F-40F6-B01E-D61152664105"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)> _
     Public Interface IAcSmSubset2
 
         Function GetOverrideSheetPublish() As Boolean
@@ -79,11 +79,11 @@ Namespace ACSMCOMPONENTS18Lib
     ''' Same layout rule as IAcSmSubset: the shared component members come first, in the same order,
     ''' before the category-specific ones.
     ''' </summary>
-    <ComImport(), Guid("629AFF63-32A0-4B5A-A107-7BAFF1C6E5A3"), InterfaceType(CShort(1))> _
+    <ComImport(), Guid("629AFF63-32A0-4B5A-A107-7BAFF1C6E5A3"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)> _
     Public Interface IAcSmViewCategories
         Inherits IAcSmComponent
 
-        <TypeLibFunc(CShort(64))> Function GetClassID() As Guid
+        <TypeLibFunc(TypeLibFuncFlags.FHidden)> Function GetClassID() As Guid
         Function GetIsDirty() As Boolean
         Sub Load(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
         Sub Save(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
@@ -110,11 +110,11 @@ Namespace ACSMCOMPONENTS18Lib
     ''' The repeated base members keep the vtable aligned, so their order must match the other
     ''' component interfaces exactly.
     ''' </summary>
-    <ComImport(), InterfaceType(CShort(1)), Guid("27ECEA01-489B-4A4D-BA23-AF83DA7B0834")> _
+    <ComImport(), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), Guid("27ECEA01-489B-4A4D-BA23-AF83DA7B0834")> _
     Public Interface IAcSmViewCategory
         Inherits IAcSmComponent
 
-        <TypeLibFunc(CShort(64))> Function GetClassID() As Guid
+        <TypeLibFunc(TypeLibFuncFlags.FHidden)> Function GetClassID() As Guid
         Function GetIsDirty() As Boolean
         Sub Load(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
         Sub Save(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pFiler As AcSmDSTFiler)
@@ -136,20 +136,20 @@ Namespace ACSMCOMPONENTS18Lib
     End Interface
 
     ''' <summary>
-    ''' TypeLibType 16 only hides the interface from browsers. Because it is IUnknown-based,
+    ''' FHidden only hides the interface from browsers. Because it is IUnknown-based,
     ''' OnFileChange must stay in the first slot and OnError in the second.
     ''' </summary>
-    <ComImport(), Guid("352CA73D-32A6-4A77-BD75-4C45B522015C"), InterfaceType(CShort(1)), TypeLibType(CShort(16))> _
+    <ComImport(), Guid("352CA73D-32A6-4A77-BD75-4C45B522015C"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FHidden)> _
     Public Interface IAdComFileWatchReactor
         Sub OnFileChange(<[In]()> ByVal action As FileNotifyAction)
         Sub OnError(<[In]()> ByVal num As Int32, <[In](), MarshalAs(UnmanagedType.BStr)> ByVal description As String)
     End Interface
 
     ''' <summary>
-    ''' TypeLibType 528 is FRestricted plus FHidden, so the interface is not offered to scripting
+    ''' With FRestricted plus FHidden, the interface is not offered to scripting
     ''' clients. The vtable order below is still binding.
     ''' </summary>
-    <ComImport(), TypeLibType(CShort(528)), InterfaceType(CShort(1)), Guid("CA95E958-F89A-4630-9139-45888E8A2EDD")> _
+    <ComImport(), TypeLibType(TypeLibTypeFlags.FHidden Or TypeLibTypeFlags.FRestricted), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), Guid("CA95E958-F89A-4630-9139-45888E8A2EDD")> _
     Public Interface INameValueMap_Internal
         Function Item(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal key As String) As <MarshalAs(UnmanagedType.BStr)> String
         Sub Add(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal key As String, <[In](), MarshalAs(UnmanagedType.BStr)> ByVal value As String)
@@ -162,10 +162,10 @@ Namespace ACSMCOMPONENTS18Lib
     ''' <summary>
     ''' This is a ComImport class, so the runtime supplies every member by forwarding to the COM
     ''' object. The empty bodies are never run, and code placed in them would not execute.
-    ''' ClassInterface 0 means no extra class interface is generated. TypeLibType 2 marks it
+    ''' ClassInterfaceType.None means no extra class interface is generated. FCanCreate marks it
     ''' creatable, so New activates the coclass registered under this Guid.
     ''' </summary>
-    <ComImport(), ClassInterface(0), TypeLibType(CShort(2)), Guid("4028F883-786C-4BD8-87F0-85ED99ECC97D")> _
+    <ComImport(), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("4028F883-786C-4BD8-87F0-85ED99ECC97D")> _
     Public Class NameValueMapClass
         Implements INameValueMap_Internal, NameValueMap
         Public Overridable Function Item(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal key As String) As <MarshalAs(UnmanagedType.BStr)> String Implements INameValueMap_Internal.Item
