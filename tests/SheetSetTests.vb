@@ -28,6 +28,7 @@ Public Class SheetSetTests
         WriteDrawing("e", "Key", "Mechanical", "M1-0005", "Key plan")
         WriteDrawing("c", "Lighting", "Electrical", "E1-0001", "Ground floor")
         WriteDrawing("d", "Site", "Landscape", "L-01", "Site plan")
+        File.WriteAllLines(Path.Combine(folder, "f.dwg"), {"Title=Notes", "Description=No group", "Layout=Model", "Layout=Notes"})
 
         Assert.Empty(RunCommand("Plant", folder))
 
@@ -41,12 +42,14 @@ Public Class SheetSetTests
         Assert.Equal({"Key|Key plan", "b|Details", "Pump_Room_1|Plan", "Pump_Room_1|Sections"}, Sheets(mechanical))
         Dim sheet = mechanical.Elements("Sheet").Last()
         Assert.Equal({"Pump_Room_1", "a desc", "M1-0203", Path.Combine(folder, "a.dwg")}, {sheet.@name, sheet.@desc, sheet.@number, sheet.@drawing})
-        Assert.Equal({"Site|Site plan"}, Sheets(dst))
+        ' A drawing with no group or code is a top-level sheet with no number.
+        Assert.Equal({"Notes|Notes", "Site|Site plan"}, Sheets(dst))
+        Assert.Equal("", dst.Elements("Sheet").First().@number)
         Assert.Equal({folder}, dst.Elements("ResourceLocation").Select(Function(r) r.Value))
 
         File.Delete(Path.Combine(folder, "d.dwg"))
         Assert.Empty(RunCommand("Plant", folder))
-        Assert.Empty(Sheets(XElement.Load(Path.Combine(folder, "Plant.dst"))))
+        Assert.Equal({"Notes|Notes"}, Sheets(XElement.Load(Path.Combine(folder, "Plant.dst"))))
     End Sub
 
     <Fact>

@@ -191,7 +191,7 @@ Namespace ACSMCOMPONENTS18Lib
         End Sub
 
         Public Sub SetNumber(number As String) Implements AcSmSheet.SetNumber
-            Me.number = number
+            Me.number = If(number, "") ' As for the COM server, a null string is the empty string.
         End Sub
 
         Friend Overrides Function ToXml() As XElement
